@@ -233,7 +233,7 @@ Public Class MainForm
                     ' source without asking.
                     If IO.File.Exists(CurrentPath & "\" & Files(Iterator).Renamed) Then
                         If DeleteBoth = False Then
-                            DeleteAll = MessageBox.Show("The rename target [" & Files(Iterator).Name & "] already exists; delete queued file? (Cancel to delete all)", "Delete Duplicate", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                            DeleteAll = MessageBox.Show("The rename target [" & Files(Iterator).Renamed & "] already exists; delete queued file? (Cancel to delete all)", "Delete Duplicate", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                             If DeleteAll = Windows.Forms.DialogResult.Yes Then
                                 IO.File.Delete(CurrentPath & "\" & Files(Iterator).Name)
                             ElseIf DeleteAll = Windows.Forms.DialogResult.Cancel Then

@@ -25,8 +25,8 @@ Public Class StartTests
         Using Main = OpenMainForm()
             Dim Seen = Answer("OK")
             Main.AboutButton.PerformClick()
-            Assert.Contains("NamEx", Seen.ToString())
-            Assert.Contains("Version " & GetType(MainForm).Assembly.GetName().Version.ToString(), Seen.ToString())
+            Assert.Contains("NamEx", Seen.Single())
+            Assert.Contains("Version " & GetType(MainForm).Assembly.GetName().Version.ToString(), Seen.Single())
         End Using
     End Sub
 
