@@ -289,9 +289,12 @@ Public Class MainForm
         StoredPatterns.SelectedIndex = -1
     End Sub
 
-    Private Sub storedpatterns_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub storedpatterns_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles StoredPatterns.MouseHover
         Dim TooltipText As String
-        TooltipText = "Pattern: " & StoredPatterns.SelectedItem.Pattern & vbCrLf & "Replace: " & StoredPatterns.SelectedItem.Replace
+        If StoredPatterns.SelectedItem Is Nothing Then
+            Return
+        End If
+        TooltipText = "Pattern: " & CType(Expressions(StoredPatterns.SelectedItem), StoredExpression).Pattern & vbCrLf & "Replace: " & CType(Expressions(StoredPatterns.SelectedItem), StoredExpression).Replace
         ToolTip.SetToolTip(StoredPatterns, TooltipText)
     End Sub
 
