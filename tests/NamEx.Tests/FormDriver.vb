@@ -15,14 +15,15 @@ Module FormDriver
     End Property
 
     ''' <summary>
-    ''' Opens a MainForm with no update check due, so that no check runs behind the test.
+    ''' Opens a MainForm whose last update check was DaysSinceUpdate days ago: with none due, no
+    ''' check runs behind the test.
     ''' </summary>
-    Function OpenMainForm() As MainForm
+    Function OpenMainForm(Optional ByVal DaysSinceUpdate As Integer = 0) As MainForm
         For Each Ticker In Tickers
             Ticker.Dispose()
         Next
         Tickers.Clear()
-        NamEx.My.MySettings.Default.LastUpdate = Date.Now
+        NamEx.My.MySettings.Default.LastUpdate = Date.Now.AddDays(-DaysSinceUpdate)
         Dim Main As New MainForm
         Main.Show()
         Application.DoEvents()
