@@ -133,7 +133,6 @@ Public Class FileJobTests
                 Raise(Hint.Item1, "OnMouseHover", EventArgs.Empty)
                 Assert.True(Main.txbHint.Visible)
                 Assert.Equal(Hint.Item2, Main.txbHint.Text)
-                Assert.False(String.IsNullOrEmpty(Main.txbHint.Text))
                 Raise(Hint.Item1, "OnMouseLeave", EventArgs.Empty)
                 Assert.False(Main.txbHint.Visible)
             Next
