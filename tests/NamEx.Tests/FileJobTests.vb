@@ -41,20 +41,16 @@ Public Class FileJobTests
     Sub ActivatingAMatchedRowTogglesIt()
         Using Main = OpenMainForm()
             Browse(Main, NewFolder("a1.txt", "b.txt"))
-            Dim Activate = Sub(Name As String)
-                               Rows(Main)(Name).Selected = True
-                               Raise(Main.lsvPreview, "OnItemActivate", EventArgs.Empty)
-                           End Sub
             ' Nothing toggles before a preview.
-            Activate("a1.txt")
+            Activate(Main, "a1.txt")
             Main.txbPattern.Text = "\d"
             Main.butPreview.PerformClick()
             Assert.Equal(Color.Silver, Rows(Main)("a1.txt").BackColor)
-            Activate("b.txt")
+            Activate(Main, "b.txt")
             Assert.NotEqual(Color.Silver, Rows(Main)("b.txt").BackColor)
-            Activate("a1.txt")
+            Activate(Main, "a1.txt")
             Assert.Equal(Color.White, Rows(Main)("a1.txt").BackColor)
-            Activate("a1.txt")
+            Activate(Main, "a1.txt")
             Assert.Equal(Color.Silver, Rows(Main)("a1.txt").BackColor)
         End Using
     End Sub
@@ -67,8 +63,7 @@ Public Class FileJobTests
             Browse(Main, Folder)
             Main.txbPattern.Text = "\d"
             Main.butPreview.PerformClick()
-            Rows(Main)("z3.txt").Selected = True
-            Raise(Main.lsvPreview, "OnItemActivate", EventArgs.Empty)
+            Activate(Main, "z3.txt")
             Main.butApply.PerformClick()
             Assert.Equal({"plain.md", "x.txt", "y.txt", "z3.txt"}, FilesIn(Folder))
             Assert.Equal("", Rows(Main)("x.txt").SubItems(2).Text)
@@ -101,8 +96,7 @@ Public Class FileJobTests
             Main.txbPattern.Text = "\d"
             Main.txbReplace.Text = ""
             Main.butPreview.PerformClick()
-            Rows(Main)("b2.txt").Selected = True
-            Raise(Main.lsvPreview, "OnItemActivate", EventArgs.Empty)
+            Activate(Main, "b2.txt")
             Answer("Yes")
             Main.DeleteFiles.PerformClick()
             Assert.Equal({"b2.txt", "c.txt"}, FilesIn(Folder))

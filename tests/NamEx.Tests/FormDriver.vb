@@ -84,6 +84,14 @@ Module FormDriver
     End Sub
 
     ''' <summary>
+    ''' Activates (double-clicks) the row of the named file.
+    ''' </summary>
+    Sub Activate(ByVal Main As MainForm, ByVal Name As String)
+        Rows(Main)(Name).Selected = True
+        Raise(Main.lsvPreview, "OnItemActivate", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
     ''' A new folder holding the named files.
     ''' </summary>
     Function NewFolder(ByVal ParamArray Names() As String) As String
