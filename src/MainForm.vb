@@ -222,8 +222,8 @@ Public Class MainForm
         Dim DeleteBoth As Boolean = False
         ShowStatus("Applying patterns...")
         For Iterator = 0 To Files.Length - 1
-            ' Only files with a preview name that are still toggled on are touched.
-            If Len(Files(Iterator).Renamed) > 0 And Files(Iterator).Enabled = True Then
+            ' Only files with a new preview name that are still toggled on are touched.
+            If Len(Files(Iterator).Renamed) > 0 And Files(Iterator).Enabled = True And Files(Iterator).Renamed <> Files(Iterator).Name Then
                 Try
                     ' SetAttributes replaces the whole attribute set, which clears ReadOnly,
                     ' Hidden and System before the move or delete.
@@ -257,6 +257,9 @@ Public Class MainForm
 
     Private Sub butUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butUpdate.Click
         ' Changes the entry selected in StoredPatterns and saves at once.
+        If StoredPatterns.SelectedItem Is Nothing Then
+            Return
+        End If
         CType(Expressions(StoredPatterns.SelectedItem), StoredExpression).Pattern = txbPattern.Text
         CType(Expressions(StoredPatterns.SelectedItem), StoredExpression).Replace = txbReplace.Text
         SaveExpressions()
@@ -271,7 +274,7 @@ Public Class MainForm
             SavedExpression.DisplayName = InputExpression
             SavedExpression.Pattern = txbPattern.Text
             SavedExpression.Replace = txbReplace.Text
-            Expressions.Add(SavedExpression.DisplayName, SavedExpression)
+            Expressions(SavedExpression.DisplayName) = SavedExpression
             SaveExpressions()
             PopulateExpressions()
             ShowStatus("Pattern added.")
@@ -299,6 +302,9 @@ Public Class MainForm
     End Sub
 
     Private Sub butDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butDelete.Click
+        If StoredPatterns.SelectedItem Is Nothing Then
+            Return
+        End If
         If MsgBox("Are you sure you want to delete [" & StoredPatterns.SelectedItem & "]?", MsgBoxStyle.YesNo, "Confirmation") = MsgBoxResult.Yes Then
             Expressions.Remove(StoredPatterns.SelectedItem)
             PopulateExpressions()

@@ -70,6 +70,21 @@ Public Class FileJobTests
         End Using
     End Sub
 
+    <Fact>
+    Sub RenameLeavesAFileWhoseNameStaysTheSame()
+        Dim Folder = NewFolder("a.txt")
+        Using Main = OpenMainForm()
+            Browse(Main, Folder)
+            Main.txbPattern.Text = "a"
+            Main.txbReplace.Text = "a"
+            Main.butPreview.PerformClick()
+            Dim Seen = Answer("Yes")
+            Main.butApply.PerformClick()
+            Assert.Empty(Seen)
+            Assert.Equal({"a.txt"}, FilesIn(Folder))
+        End Using
+    End Sub
+
     <Theory>
     <InlineData("Yes", 2, "a.txt")>
     <InlineData("No", 2, "a.txt a1.txt a2.txt")>

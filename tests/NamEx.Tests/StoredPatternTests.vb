@@ -22,6 +22,11 @@ Public Class StoredPatternTests
             Main.butAdd.PerformClick()
             Assert.Equal({"Numbers"}, Names(Main))
             Assert.Equal({"Numbers", "\d+", "N"}, IO.File.ReadAllLines(ExpressionsFile))
+            ' A name that is already stored takes the new pattern.
+            Main.txbPattern.Text = "\d"
+            Answer("OK", "Numbers")
+            Main.butAdd.PerformClick()
+            Assert.Equal({"Numbers", "\d", "N"}, IO.File.ReadAllLines(ExpressionsFile))
 
             Dim Seen = Answer("OK", "", Times:=2)
             Main.butAdd.PerformClick()
@@ -47,6 +52,14 @@ Public Class StoredPatternTests
     Sub UpdateAndDeleteChangeTheFile()
         IO.File.WriteAllLines(ExpressionsFile, {"Numbers", "\d", "#", "Dots", "\.", "_"})
         Using Main = OpenMainForm()
+            ' With nothing selected, Update and Delete change nothing.
+            Main.txbPattern.Text = "x"
+            Main.butUpdate.PerformClick()
+            Dim Seen = Answer("Yes")
+            Main.butDelete.PerformClick()
+            Assert.Empty(Seen)
+            Assert.Equal({"Dots", "Numbers"}, Names(Main))
+            Assert.Equal({"Numbers", "\d", "#", "Dots", "\.", "_"}, IO.File.ReadAllLines(ExpressionsFile))
             Main.StoredPatterns.SelectedItem = "Numbers"
             Main.txbPattern.Text = "\d+"
             Main.butUpdate.PerformClick()
