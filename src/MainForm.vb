@@ -43,6 +43,7 @@ Public Class MainForm
         Else
             ContextActive = True
             butContext.Text = "Remove Context"
+            ContextKey.Close()
         End If
     End Sub
 
@@ -60,6 +61,8 @@ Public Class MainForm
             ' Explorer runs the default value of the Command subkey, replacing %1 with the folder
             ' path.
             CommandKey.SetValue("", System.Windows.Forms.Application.StartupPath & "\NamEx.exe %1")
+            CommandKey.Close()
+            FX.Close()
             PopulateContextButton()
         End If
     End Sub
