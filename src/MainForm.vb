@@ -175,8 +175,7 @@ Public Class MainForm
         End If
 
         lsvPreview.EndUpdate()
-        ' Panel 0 shows the file count, panel 1 the match count and panel 2 the status text.
-        StatusBar.Panels(0).Text = Files.Length & " Files"
+        StatusTotal.Text = Files.Length & " Files"
     End Sub
 
     Private Sub ProcessFiles()
@@ -217,7 +216,7 @@ Public Class MainForm
             End If
 
         Next
-        StatusBar.Panels(1).Text = TotalMatches & " Matches"
+        StatusMatches.Text = TotalMatches & " Matches"
     End Sub
 
     Private Sub ApplyChanges()
@@ -441,7 +440,7 @@ Public Class MainForm
 
 
     Private Sub ShowStatus(ByVal Buffer As String)
-        StatusBar.Panels(2).Text = Buffer
+        StatusMessage.Text = Buffer
     End Sub
 
     Private Sub AboutButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutButton.Click

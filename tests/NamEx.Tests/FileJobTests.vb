@@ -7,10 +7,10 @@ Public Class FileJobTests
         Using Main = OpenMainForm()
             Browse(Main, Folder)
             Assert.Equal("NamEx - " & Folder, Main.Text)
-            Assert.Equal("2 Files", Main.StatusBar.Panels(0).Text)
+            Assert.Equal("2 Files", Main.StatusTotal.Text)
             IO.File.WriteAllText(IO.Path.Combine(Folder, "c.txt"), "")
             Main.RefreshButton.PerformClick()
-            Assert.Equal("3 Files", Main.StatusBar.Panels(0).Text)
+            Assert.Equal("3 Files", Main.StatusTotal.Text)
             Assert.True(Rows(Main).ContainsKey("c.txt"))
         End Using
     End Sub
@@ -26,7 +26,7 @@ Public Class FileJobTests
             Assert.Equal({"a1b2.txt", "12", "a#b#.txt"}, {Matched.SubItems(0).Text, Matched.SubItems(1).Text, Matched.SubItems(2).Text})
             Assert.Equal({Color.Blue, Color.Silver}, {Matched.ForeColor, Matched.BackColor})
             Assert.Equal("", Rows(Main)("notes.md").SubItems(1).Text)
-            Assert.Equal("1 Matches", Main.StatusBar.Panels(1).Text)
+            Assert.Equal("1 Matches", Main.StatusMatches.Text)
 
             ' An invalid pattern brings its message and keeps the last preview.
             Dim Seen = Answer("OK")
@@ -115,7 +115,7 @@ Public Class FileJobTests
             Answer("Yes")
             Main.DeleteFiles.PerformClick()
             Assert.Equal({"b2.txt", "c.txt"}, FilesIn(Folder))
-            Assert.Equal("2 Files", Main.StatusBar.Panels(0).Text)
+            Assert.Equal("2 Files", Main.StatusTotal.Text)
         End Using
     End Sub
 

@@ -38,7 +38,7 @@ Public Class UpdateCheckTests
         WebRequest.DefaultWebProxy = New WebProxy("127.0.0.1", If(Port = 0, SitePort, Port))
         Using Main = OpenMainForm(DaysSinceUpdate:=8)
             Asked = Answer(Reply)
-            Dim Status = Main.StatusBar.Panels(2)
+            Dim Status = Main.StatusMessage
             Dim Deadline = Date.Now.AddSeconds(30)
             Do While (Status.Text = "Idle" OrElse Status.Text.StartsWith("Checking") OrElse (Status.Text.StartsWith("New") AndAlso Asked.Count = 0)) AndAlso Date.Now < Deadline
                 Application.DoEvents()
@@ -76,7 +76,7 @@ Public Class UpdateCheckTests
                 Application.DoEvents()
                 Threading.Thread.Sleep(20)
             Next
-            Assert.Equal("Idle", Main.StatusBar.Panels(2).Text)
+            Assert.Equal("Idle", Main.StatusMessage.Text)
             Assert.Equal(LastUpdate, NamEx.My.MySettings.Default.LastUpdate)
         End Using
     End Sub
