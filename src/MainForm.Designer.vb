@@ -34,8 +34,8 @@ Partial Class MainForm
         Me.butQuantifiers = New System.Windows.Forms.Button
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.butPreview = New System.Windows.Forms.Button
-        Me.Label2 = New System.Windows.Forms.Label
-        Me.Label1 = New System.Windows.Forms.Label
+        Me.lblReplace = New System.Windows.Forms.Label
+        Me.lblPattern = New System.Windows.Forms.Label
         Me.txbReplace = New System.Windows.Forms.TextBox
         Me.DeleteFiles = New System.Windows.Forms.Button
         Me.txbPattern = New System.Windows.Forms.TextBox
@@ -143,8 +143,8 @@ Partial Class MainForm
         Me.GroupBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.GroupBox1.Controls.Add(Me.butPreview)
-        Me.GroupBox1.Controls.Add(Me.Label2)
-        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Controls.Add(Me.lblReplace)
+        Me.GroupBox1.Controls.Add(Me.lblPattern)
         Me.GroupBox1.Controls.Add(Me.txbReplace)
         Me.GroupBox1.Controls.Add(Me.DeleteFiles)
         Me.GroupBox1.Controls.Add(Me.txbPattern)
@@ -163,23 +163,23 @@ Partial Class MainForm
         Me.butPreview.TabIndex = 17
         Me.butPreview.Text = "Preview"
         '
-        'Label2
+        'lblReplace
         '
-        Me.Label2.Location = New System.Drawing.Point(95, 72)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(100, 16)
-        Me.Label2.TabIndex = 16
-        Me.Label2.Text = "Replace"
-        Me.ToolTip.SetToolTip(Me.Label2, "Click to clear")
+        Me.lblReplace.Location = New System.Drawing.Point(95, 72)
+        Me.lblReplace.Name = "lblReplace"
+        Me.lblReplace.Size = New System.Drawing.Size(100, 16)
+        Me.lblReplace.TabIndex = 16
+        Me.lblReplace.Text = "Replace"
+        Me.ToolTip.SetToolTip(Me.lblReplace, "Click to clear")
         '
-        'Label1
+        'lblPattern
         '
-        Me.Label1.Location = New System.Drawing.Point(95, 20)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(100, 16)
-        Me.Label1.TabIndex = 15
-        Me.Label1.Text = "Pattern"
-        Me.ToolTip.SetToolTip(Me.Label1, "Click to clear")
+        Me.lblPattern.Location = New System.Drawing.Point(95, 20)
+        Me.lblPattern.Name = "lblPattern"
+        Me.lblPattern.Size = New System.Drawing.Size(100, 16)
+        Me.lblPattern.TabIndex = 15
+        Me.lblPattern.Text = "Pattern"
+        Me.ToolTip.SetToolTip(Me.lblPattern, "Click to clear")
         '
         'txbReplace
         '
@@ -376,8 +376,8 @@ Partial Class MainForm
     Friend WithEvents butQuantifiers As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents butPreview As System.Windows.Forms.Button
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblReplace As System.Windows.Forms.Label
+    Friend WithEvents lblPattern As System.Windows.Forms.Label
     Friend WithEvents txbReplace As System.Windows.Forms.TextBox
     Friend WithEvents txbPattern As System.Windows.Forms.TextBox
     Friend WithEvents butApply As System.Windows.Forms.Button

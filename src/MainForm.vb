@@ -455,11 +455,11 @@ Public Class MainForm
         End If
     End Sub
 
-    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.Click
+    Private Sub lblPattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPattern.Click
         txbPattern.Clear()
     End Sub
 
-    Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
+    Private Sub lblReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblReplace.Click
         txbReplace.Clear()
     End Sub
 

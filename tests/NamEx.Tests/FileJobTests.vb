@@ -128,9 +128,9 @@ Public Class FileJobTests
             Raise(Main.lsvPreview, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, Row.X + 5, Row.Y + 5, 0))
             Assert.Equal("^a.txt", Main.txbPattern.Text)
             Main.txbReplace.Text = "x"
-            Raise(Main.Label1, "OnClick", EventArgs.Empty)
+            Raise(Main.lblPattern, "OnClick", EventArgs.Empty)
             Assert.Equal({"", "x"}, {Main.txbPattern.Text, Main.txbReplace.Text})
-            Raise(Main.Label2, "OnClick", EventArgs.Empty)
+            Raise(Main.lblReplace, "OnClick", EventArgs.Empty)
             Assert.Equal("", Main.txbReplace.Text)
         End Using
     End Sub
