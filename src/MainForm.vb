@@ -53,16 +53,16 @@ Public Class MainForm
             Registry.ClassesRoot.DeleteSubKeyTree("Folder\shell\NamEx")
             PopulateContextButton()
         Else
-            Dim FX As RegistryKey
+            Dim ShellKey As RegistryKey
             Dim CommandKey As RegistryKey
-            FX = Registry.ClassesRoot.CreateSubKey("Folder\shell\NamEx")
-            FX.SetValue("", "NamEx")
-            CommandKey = FX.CreateSubKey("Command")
+            ShellKey = Registry.ClassesRoot.CreateSubKey("Folder\shell\NamEx")
+            ShellKey.SetValue("", "NamEx")
+            CommandKey = ShellKey.CreateSubKey("Command")
             ' Explorer runs the default value of the Command subkey, replacing %1 with the folder
             ' path.
             CommandKey.SetValue("", System.Windows.Forms.Application.StartupPath & "\NamEx.exe %1")
             CommandKey.Close()
-            FX.Close()
+            ShellKey.Close()
             PopulateContextButton()
         End If
     End Sub
@@ -220,8 +220,8 @@ Public Class MainForm
     End Sub
 
     Private Sub ApplyChanges()
-        Dim DeleteAll As DialogResult
-        Dim DeleteBoth As Boolean = False
+        Dim Answer As DialogResult
+        Dim DeleteAll As Boolean = False
         ShowStatus("Applying patterns...")
         For Iterator = 0 To Files.Length - 1
             ' Only files with a new preview name that are still toggled on are touched.
@@ -234,13 +234,13 @@ Public Class MainForm
                     ' leaves both files, and Cancel deletes it and deletes every later colliding
                     ' source without asking.
                     If IO.File.Exists(CurrentPath & "\" & Files(Iterator).Renamed) Then
-                        If DeleteBoth = False Then
-                            DeleteAll = MessageBox.Show("The rename target [" & Files(Iterator).Renamed & "] already exists; delete queued file? (Cancel to delete all)", "Delete Duplicate", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
-                            If DeleteAll = Windows.Forms.DialogResult.Yes Then
+                        If DeleteAll = False Then
+                            Answer = MessageBox.Show("The rename target [" & Files(Iterator).Renamed & "] already exists; delete queued file? (Cancel to delete all)", "Delete Duplicate", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
+                            If Answer = Windows.Forms.DialogResult.Yes Then
                                 IO.File.Delete(CurrentPath & "\" & Files(Iterator).Name)
-                            ElseIf DeleteAll = Windows.Forms.DialogResult.Cancel Then
+                            ElseIf Answer = Windows.Forms.DialogResult.Cancel Then
                                 IO.File.Delete(CurrentPath & "\" & Files(Iterator).Name)
-                                DeleteBoth = True
+                                DeleteAll = True
                             End If
                         Else
                             IO.File.Delete(CurrentPath & "\" & Files(Iterator).Name)
@@ -294,7 +294,7 @@ Public Class MainForm
         StoredPatterns.SelectedIndex = -1
     End Sub
 
-    Private Sub storedpatterns_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles StoredPatterns.MouseHover
+    Private Sub StoredPatterns_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles StoredPatterns.MouseHover
         Dim TooltipText As String
         If StoredPatterns.SelectedItem Is Nothing Then
             Return
@@ -318,7 +318,7 @@ Public Class MainForm
     ''' <summary>
     ''' Stored patterns are written again on close, along with the window and column layout.
     ''' </summary>
-    Private Sub Form1_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub MainForm_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         SaveExpressions()
         SizeStorage.FormSave(Me)
         SizeStorage.ListviewSave(lsvPreview)
@@ -511,7 +511,7 @@ Public Class MainForm
         PopulateFiles()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SetColumns()
         Hints.SetTooltips()
         LoadExpressions()
@@ -534,7 +534,7 @@ Public Class MainForm
         SetContext()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RefreshButton.Click
+    Private Sub RefreshButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RefreshButton.Click
         GetFiles()
         PopulateFiles()
     End Sub
